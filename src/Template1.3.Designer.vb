@@ -1,0 +1,4 @@
+Partial Public Class Template1
+    Inherits GrapeCity.Win.MultiRow.Template
+
+End Class
