@@ -312,11 +312,17 @@ Public Class mFrmH5015SK_店日別売上表
     End Sub
 
     Private Sub subScreenImage_Get()
-        ' Alt+PrintScreen puts an image of the active window on the clipboard. It is saved only if
-        ' a bitmap is present, using a relative path, so the file goes to the current working
-        ' directory.
+        ' Alt+PrintScreen puts an image of the active window on the clipboard. It is saved using a
+        ' relative path, so the file goes to the current working directory.
         SendKeys.SendWait("%{PRTSC}")
         Dim ODB As IDataObject = Clipboard.GetDataObject
+        If ODB Is Nothing OrElse Not ODB.GetDataPresent(DataFormats.Bitmap) Then
+            ' No bitmap on the clipboard (under mono Alt+PrintScreen captures nothing): take the
+            ' window from the screen instead.
+            Dim bmpScreen As New Bitmap(Me.Width, Me.Height)
+            Graphics.FromImage(bmpScreen).CopyFromScreen(Me.Location, Point.Empty, Me.Size)
+            ODB = New DataObject(DataFormats.Bitmap, bmpScreen)
+        End If
         If ODB.GetDataPresent(DataFormats.Bitmap) Then
             Dim myBitmap As Bitmap = CType(ODB.GetData(DataFormats.Bitmap), Bitmap)
             myBitmap.Save("ScreenImage.bmp", System.Drawing.Imaging.ImageFormat.Bmp)

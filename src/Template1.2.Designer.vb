@@ -1,8 +1,0 @@
-Partial Class Template1
-    Inherits GrapeCity.Win.MultiRow.Template
-
-#Region " Layout "
-
-#End Region
-
-End Class

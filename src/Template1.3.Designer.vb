@@ -1,4 +1,0 @@
-Partial Public Class Template1
-    Inherits GrapeCity.Win.MultiRow.Template
-
-End Class
