@@ -15,6 +15,6 @@ service postgresql start >/dev/null
 sql() { su postgres -c "psql -qtAc \"$1\""; }
 [ "$(sql "SELECT 1 FROM pg_roles WHERE rolname = 'h5015sk'")" = 1 ] || sql "CREATE ROLE h5015sk LOGIN PASSWORD 'h5015sk'"
 [ "$(sql "SELECT 1 FROM pg_database WHERE datname = 'mate'")" = 1 ] || sql "CREATE DATABASE mate OWNER h5015sk"
-PGPASSWORD=h5015sk psql -q -h localhost -U h5015sk -d mate -f src/schema.sql
+PGOPTIONS="-c client_min_messages=warning" PGPASSWORD=h5015sk psql -q -h localhost -U h5015sk -d mate -f src/schema.sql
 bash stubs/printer.sh
 dotnet build -v q -nologo src/H5015SK.vbproj

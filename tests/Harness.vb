@@ -52,9 +52,18 @@ Module Harness
         Loop
     End Sub
 
-    ''' <summary>Presses a key on a form as the keyboard does (its KeyDown runs).</summary>
-    Public Sub subPress(ByVal frm As Form, ByVal key As Keys)
-        frm.GetType().GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {New KeyEventArgs(key)})
+    ''' <summary>Presses a key on a form or control as the keyboard does (its KeyDown runs).</summary>
+    Public Sub subPress(ByVal ctl As Control, ByVal key As Keys)
+        subKey(ctl, "OnKeyDown", New KeyEventArgs(key))
+    End Sub
+    ''' <summary>Types characters into a control as the keyboard does.</summary>
+    Public Sub subType(ByVal ctl As Control, ByVal strText As String)
+        For Each ch As Char In strText
+            subKey(ctl, "OnKeyPress", New KeyPressEventArgs(ch))
+        Next
+    End Sub
+    Private Sub subKey(ByVal ctl As Control, ByVal strMethod As String, ByVal e As EventArgs)
+        ctl.GetType().GetMethod(strMethod, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {e})
     End Sub
 
     ''' <summary>

@@ -26,6 +26,29 @@ Public Class SalesScreenTests
     End Sub
 
     <Fact>
+    Public Sub TypingABudget_RecalculatesTheDayTheMonthToDateAndTheTotal()
+        subStart()
+        Using frm As mFrmH5015SK_店日別売上表 = fnc売上表()
+            Dim g = frm.mrs店日別売上表
+            subPress(g, Keys.Down)                      ' from 2/1's budget, where the screen starts
+            subWait(Function() g.CurrentRow.Index = 1)
+            subType(g, "120000")
+            subPress(g, Keys.Return)
+            subWait(Function() g.CurrentRow.Index = 2)
+            Assert.Equal(2, g.CurrentCellPosition.CellIndex)
+            Assert.Equal(120000D, CDec(g(1, "日割＿予算").Value))
+            Assert.Equal(85D, Fix(CDec(g(1, "日割＿達成率").Value)))
+            Assert.Equal(-18000D, CDec(g(1, "日割＿差異").Value))
+            Assert.Equal(0D, CDec(g(0, "月間＿累計予算").Value))
+            Assert.Equal(120000D, CDec(g(1, "月間＿累計予算").Value))
+            Assert.Equal(120000D, CDec(g(28, "月間＿累計予算").Value))
+            Assert.Equal(CDec(g(28, "月間＿累計実績").Value) - 120000D, CDec(g(28, "月間＿差異").Value))
+            Assert.Equal(120000D, CDec(g(28, "合計＿日割＿予算").Value))
+            Assert.Equal(120000D, CDec(g(28, "合計＿月間＿累計予算").Value))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub F12_SavesEveryDaysBudgetWhenAnsweredYes_NothingWhenNo()
         subStart()
         Using frm As mFrmH5015SK_店日別売上表 = fnc売上表()
@@ -77,7 +100,9 @@ Public Class SalesScreenTests
         subStart()
         Dim strPdf As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString & ".pdf")
         Dim strPrinted As String = IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
-        Dim intPrinted As Integer = If(IO.Directory.Exists(strPrinted), IO.Directory.GetFiles(strPrinted).Length, 0)
+        Dim datStart As Date = Now
+        Dim fncPrinted As Func(Of Boolean) = Function() IO.Directory.Exists(strPrinted) AndAlso
+            IO.Directory.GetFiles(strPrinted).Any(Function(f) IO.File.GetLastWriteTime(f) >= datStart)
         Using frm As mFrmH5015SK_店日別売上表 = fnc売上表()
             subSaveAs(strPdf)
             subAnswer(DialogResult.No)
@@ -87,12 +112,12 @@ Public Class SalesScreenTests
             End Using
             Dim strText As String = Text.Encoding.ASCII.GetString(IO.File.ReadAllBytes(strPdf))
             Assert.StartsWith("%PDF", strText)
-            Assert.Contains("/Subtype /Image", strText)
+            Assert.Contains("/Subtype/Image", strText)
 
             subAnswer(DialogResult.No)
             subPress(frm, Keys.F6)
         End Using
-        subWait(Function() IO.Directory.Exists(strPrinted) AndAlso IO.Directory.GetFiles(strPrinted).Length > intPrinted, 30)
-        Assert.True(IO.Directory.GetFiles(strPrinted).Length > intPrinted)
+        subWait(fncPrinted, 30)
+        Assert.True(fncPrinted())
     End Sub
 End Class
