@@ -10,16 +10,18 @@ Public Class mFrmRptPrint
 
     Public Sub New()
         Me.Document = New Printing.PrintDocument
-        Me.Document.DefaultPageSettings.Landscape = True
         AddHandler Me.Document.PrintPage, AddressOf Document_PrintPage
+        ' mono's preview gives its print button (the first on its tool bar) no job: print from it here.
+        For Each ctl As Control In Me.Controls
+            If TypeOf ctl Is ToolBar Then AddHandler CType(ctl, ToolBar).ButtonClick, AddressOf tlb_ButtonClick
+        Next
         Me.ClientSize = New Size(1000, 700)
         Me.StartPosition = FormStartPosition.CenterScreen
     End Sub
     Protected Overrides Sub OnLoad(e As EventArgs)
         Select Case gintPrintType
             Case 2
-                Me.Document.PrintController = New Printing.StandardPrintController
-                Me.Document.Print()
+                sub印刷()
                 Me.DialogResult = DialogResult.OK
             Case 3
                 Using doc As New PdfSharp.Pdf.PdfDocument, img As XImage = XImage.FromFile(IO.Path.GetFullPath(C_IMAGE))
@@ -37,6 +39,14 @@ Public Class mFrmRptPrint
             Case Else
                 MyBase.OnLoad(e)
         End Select
+    End Sub
+    Private Sub tlb_ButtonClick(sender As Object, e As ToolBarButtonClickEventArgs)
+        If CType(sender, ToolBar).Buttons.IndexOf(e.Button) = 0 Then sub印刷()
+    End Sub
+    ''' <summary>Prints to the default printer (the preview leaves its own controller on the document).</summary>
+    Private Sub sub印刷()
+        Me.Document.PrintController = New Printing.StandardPrintController
+        Me.Document.Print()
     End Sub
     Private Sub Document_PrintPage(sender As Object, e As Printing.PrintPageEventArgs)
         Using img As Image = Image.FromFile(IO.Path.GetFullPath(C_IMAGE))
