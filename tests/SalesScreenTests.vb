@@ -70,21 +70,25 @@ Public Class SalesScreenTests
     End Sub
 
     <Fact>
-    Public Sub F8_WritesTheCsv_ACancelledDialogWritesNothing()
+    Public Sub F8_WritesTheCsv_ACancelledDialogOrAnotherExtensionWritesNothing()
         subStart()
         Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString & ".csv")
         Using frm As mFrmH5015SK_店日別売上表 = fnc売上表()
-            Dim strMsg As String = Nothing
-            subSaveAs(Nothing)
-            subWhenOpen("MessageBoxForm", Sub(f)
-                                              strMsg = frm.CntFP.mcntFPstrMsg
-                                              f.DialogResult = DialogResult.No
-                                          End Sub)
-            subPress(frm, Keys.F8)
-            Assert.Equal(fncMsg(21), strMsg)
-            subSaveAs(strFile)
-            subAnswer(DialogResult.No)
-            subPress(frm, Keys.F8)
+            ' The message on the panel when the budget question comes after the CSV job.
+            Dim fncMsgBeforeQuestion = Function(strSaveAs As String) As String
+                                           Dim strMsg As String = Nothing
+                                           subSaveAs(strSaveAs)
+                                           subWhenOpen("MessageBoxForm", Sub(f)
+                                                                             strMsg = frm.CntFP.mcntFPstrMsg
+                                                                             f.DialogResult = DialogResult.No
+                                                                         End Sub)
+                                           subPress(frm, Keys.F8)
+                                           Return strMsg
+                                       End Function
+            Assert.Equal(fncMsg(21), fncMsgBeforeQuestion(Nothing))
+            Assert.Equal(fncMsg(22), fncMsgBeforeQuestion(IO.Path.ChangeExtension(strFile, ".txt")))
+            Assert.False(IO.File.Exists(IO.Path.ChangeExtension(strFile, ".txt")))
+            Assert.Equal(fncMsg(27), fncMsgBeforeQuestion(strFile))
         End Using
         Dim strLines() As String = IO.File.ReadAllLines(strFile, Text.Encoding.GetEncoding("Shift_JIS"))
         Assert.Equal(3 + 29, strLines.Length)
