@@ -320,12 +320,15 @@ Public Class mFrmH5015SK_店日別売上表
             ' No bitmap on the clipboard (under mono Alt+PrintScreen captures nothing): take the
             ' window from the screen instead.
             Dim bmpScreen As New Bitmap(Me.Width, Me.Height)
-            Graphics.FromImage(bmpScreen).CopyFromScreen(Me.Location, Point.Empty, Me.Size)
+            Using grpScreen As Graphics = Graphics.FromImage(bmpScreen)
+                grpScreen.CopyFromScreen(Me.Location, Point.Empty, Me.Size)
+            End Using
             ODB = New DataObject(DataFormats.Bitmap, bmpScreen)
         End If
         If ODB.GetDataPresent(DataFormats.Bitmap) Then
             Dim myBitmap As Bitmap = CType(ODB.GetData(DataFormats.Bitmap), Bitmap)
             myBitmap.Save("ScreenImage.bmp", System.Drawing.Imaging.ImageFormat.Bmp)
+            myBitmap.Dispose()
         End If
     End Sub
 
@@ -703,7 +706,7 @@ Public Class mFrmH5015SK_店日別売上表
             End If
 
             'ｾｯﾄ率前年比
-            strItem_Write = strItem_Write & cls週単位売上.YearOnYearSetRate.ToString & ","
+            strItem_Write = strItem_Write & cls週単位売上.YearOnYearSetRate.ToString
 
             If gobjCommDB.pfcCSV_Write_Item(gstrPGMID, True, strItem_Write) = False Then
                 Dim objMsg01 As clsCommDB.mclsCommDB
@@ -832,7 +835,7 @@ Public Class mFrmH5015SK_店日別売上表
         If (CDec(mrs店日別売上表(intRow, "日割＿実績").Value) = 0 Or CDec(mrs店日別売上表(intRow, "日割＿予算").Value) = 0) Then
             mrs店日別売上表(intRow, "日割＿達成率").Value = 0
         Else
-            mrs店日別売上表(intRow, "日割＿達成率").Value = CDec(mrs店日別売上表(intRow, "日割＿実績").Value) / CDec(mrs店日別売上表(intRow, "日割＿予算").Value) * 100
+            mrs店日別売上表(intRow, "日割＿達成率").Value = Fix(CDec(mrs店日別売上表(intRow, "日割＿実績").Value) / CDec(mrs店日別売上表(intRow, "日割＿予算").Value) * 100)
         End If
         mrs店日別売上表(intRow, "日割＿差異").Value = CDec(mrs店日別売上表(intRow, "日割＿実績").Value) - CDec(mrs店日別売上表(intRow, "日割＿予算").Value)
 
@@ -869,7 +872,7 @@ Public Class mFrmH5015SK_店日別売上表
         If CDec(mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿日割＿実績").Value) = 0 Or CDec(mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿日割＿予算").Value) = 0 Then
             mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿日割＿達成率").Value = 0
         Else
-            mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿日割＿達成率").Value = CDec(mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿日割＿実績").Value) / CDec(mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿日割＿予算").Value) * 100
+            mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿日割＿達成率").Value = Fix(CDec(mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿日割＿実績").Value) / CDec(mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿日割＿予算").Value) * 100)
         End If
         mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿日割＿差異").Value = CDec(mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿日割＿実績").Value) - CDec(mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿日割＿予算").Value)
 
@@ -890,7 +893,7 @@ Public Class mFrmH5015SK_店日別売上表
             If CDec(mrs店日別売上表(I, "月間＿累計実績").Value) = 0 Or CDec(mrs店日別売上表(I, "月間＿累計予算").Value) = 0 Then
                 mrs店日別売上表(I, "月間＿達成率").Value = 0
             Else
-                mrs店日別売上表(I, "月間＿達成率").Value = CDec(mrs店日別売上表(I, "月間＿累計実績").Value) / CDec(mrs店日別売上表(I, "月間＿累計予算").Value) * 100
+                mrs店日別売上表(I, "月間＿達成率").Value = Fix(CDec(mrs店日別売上表(I, "月間＿累計実績").Value) / CDec(mrs店日別売上表(I, "月間＿累計予算").Value) * 100)
             End If
             mrs店日別売上表(I, "月間＿差異").Value = CDec(mrs店日別売上表(I, "月間＿累計実績").Value) - CDec(mrs店日別売上表(I, "月間＿累計予算").Value)
             If I = gdtbMain.Rows.Count - 1 Then
@@ -898,9 +901,26 @@ Public Class mFrmH5015SK_店日別売上表
                 If CDec(mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿月間＿累計実績").Value) = 0 Or CDec(mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿月間＿累計予算").Value) = 0 Then
                     mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿月間＿達成率").Value = 0
                 Else
-                    mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿月間＿達成率").Value = CDec(mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿月間＿累計実績").Value) / CDec(mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿月間＿累計予算").Value) * 100
+                    mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿月間＿達成率").Value = Fix(CDec(mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿月間＿累計実績").Value) / CDec(mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿月間＿累計予算").Value) * 100)
                 End If
                 mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿月間＿差異").Value = CDec(mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿月間＿累計実績").Value) - CDec(mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿月間＿累計予算").Value)
+            End If
+        Next
+
+        ' 再計算:週計　Each week's subtotal is summed again as the fill sums it, with the budgets and
+        ' counts as they now stand in the grid in place of the loaded ones.
+        Dim cls週単位売上 As New clsWeekly
+        For I = 0 To gdtbMain.Rows.Count - 1
+            dr = gdtbMain.Rows(I)
+            cls週単位売上.Add(dr)
+            cls週単位売上.uriYos += CDec(mrs店日別売上表(I, "日割＿予算").Value) - CDec(dr("URI_YOS"))
+            cls週単位売上.totalUriYos = CDec(mrs店日別売上表(I, "月間＿累計予算").Value)
+            cls週単位売上.kyakuYos += CDec(mrs店日別売上表(I, "顧客ｶｰﾄﾞ獲得件数＿目標").Value) - CDec(dr("KYAKU_CARD_YOS"))
+            cls週単位売上.kyakuCnt += CDec(mrs店日別売上表(I, "顧客ｶｰﾄﾞ獲得件数＿実績").Value) - CDec(dr("KYAKU_CARD_CNT"))
+            cls週単位売上.arigatouCnt += CDec(mrs店日別売上表(I, "ありがとう獲得件数＿実績").Value) - CDec(dr("ARIGATOU_CNT"))
+            If mrs店日別売上表(I, "週＿合計").Visible Then
+                subﾃﾞｰﾀ設定(I, cls週単位売上, "週＿")
+                cls週単位売上.Clear()
             End If
         Next
 

@@ -45,6 +45,11 @@ Public Class SalesScreenTests
             Assert.Equal(CDec(g(28, "月間＿累計実績").Value) - 120000D, CDec(g(28, "月間＿差異").Value))
             Assert.Equal(120000D, CDec(g(28, "合計＿日割＿予算").Value))
             Assert.Equal(120000D, CDec(g(28, "合計＿月間＿累計予算").Value))
+            ' The subtotal of the week typed into, and every later week's month-to-date budget.
+            Assert.Equal(120000D, CDec(g(3, "週＿日割＿予算").Value))
+            Assert.Equal(290000D, CDec(g(3, "週＿日割＿差異").Value))
+            Assert.Equal(120000D, CDec(g(10, "週＿月間＿累計予算").Value))
+            Assert.Equal(0D, CDec(g(10, "週＿日割＿予算").Value))
         End Using
     End Sub
 
@@ -95,7 +100,7 @@ Public Class SalesScreenTests
         Assert.Equal("店日別売上表(H5015SK)", strLines(0))
         Assert.Equal("店舗:901,年月:2024/02", strLines(1))
         Assert.Equal(21, strLines(2).Split(","c).Length)
-        Assert.Equal("20240201,木,0,101000,0,101000,0,101000,0,101000,20001,20001,504,100,125,250,156,1010,404,2.50,125,", strLines(3))
+        Assert.Equal("20240201,木,0,101000,0,101000,0,101000,0,101000,20001,20001,504,100,125,250,156,1010,404,2.50,125", strLines(3))
         Assert.StartsWith("20240210,土,0,0,0,0,0,", strLines(12))
     End Sub
 
