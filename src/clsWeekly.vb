@@ -265,7 +265,6 @@ Public Class clsWeekly
         Dim dFindDate(0) As Object
         Dim drBuf As DataRow
 
-        Dim dCurrent As Decimal = 0
         dFindDate(0) = row("DATE")
         ' Rows.Find needs a primary key on gdtbKyaku that matches DATE. A date with no customer
         ' row adds nothing to kyaku.

@@ -150,8 +150,6 @@ Public Class mFrmH5015SK_店日別売上表
         '結果を全てMultiRowに転送する。
         '*******************************
         Dim intIndex As Integer = 0
-        Dim intCol As Integer = 0
-        Dim intRow As Integer = 0
 
         ' The grid is hidden while thousands of cell values and visibilities are set, then shown
         ' once at the end.
@@ -307,7 +305,6 @@ Public Class mFrmH5015SK_店日別売上表
                 sub更新処理()
 
         End Select
-        e = 0
 
     End Sub
 
@@ -374,8 +371,6 @@ Public Class mFrmH5015SK_店日別売上表
         Me.mrs店日別売上表(rowIndex, cellName).Visible = True
     End Sub
     Private Sub RowHide(ByVal rowIndex As Int32, ByVal key As String)
-        Dim i As Integer = 0
-        Dim row As DataRow
 
         Me.mrs店日別売上表(rowIndex, key & "合計").VerticalResize(20 * -1)
         CellHide(rowIndex, key & "合計")
@@ -401,8 +396,6 @@ Public Class mFrmH5015SK_店日別売上表
         CellHide(rowIndex, key & "前年比ｾｯﾄ率")
     End Sub
     Private Sub RowShow(ByVal rowIndex As Int32, ByVal key As String)
-        Dim i As Integer = 0
-        Dim row As DataRow
         Me.mrs店日別売上表(rowIndex, key & "合計").VerticalResize(20)
         CellShow(rowIndex, key & "合計")
         CellShow(rowIndex, key & "日割＿予算")
@@ -455,9 +448,6 @@ Public Class mFrmH5015SK_店日別売上表
         gobjCommDB.mstrCSV_Write_Filter = "CSVファイル(*.csv)|*.CSV"
         gobjCommDB.mstrCSV_Write_Filter_Chk = ".CSV"
         gobjCommDB.pfcCSV_Write_Main()
-
-        Dim strFile_Name As String
-        strFile_Name = gobjCommDB.mstrCSV_Write_File_Name           ' 書き込み終了時の情報保管
 
         intStatus = gobjCommDB.mintCSV_Write_Status                 ' 書き込み終了時の情報保管
 
@@ -516,7 +506,6 @@ Public Class mFrmH5015SK_店日別売上表
     End Sub
     Private Function fncCSV_Write_Head() As Boolean
         Dim strItem_Write As String
-        strItem_Write = ""
         strItem_Write = (Replace(Replace(gHeaderTitle, " ", ""), "　", "")) & "(" & gstrPGMID & ")" & vbCrLf
 
         If gobjCommDB.pfcCSV_Write_Item(
@@ -588,13 +577,6 @@ Public Class mFrmH5015SK_店日別売上表
     Private Function fncCSV_Write_Item() As Boolean
         Dim strItem_Write As String
         Dim row As DataRow
-        Dim wkintCol As Integer
-
-        Dim wkintBUMON_CD As Integer
-        Dim wkintSECTION As Integer
-
-
-        wkintCol = gdtbMain.Columns.Count                ' 列数カウントセット
         Dim rowCount As Integer = 0
 
         ' The progress bar is on gFrmプリント範囲's function panel, not on this form.
@@ -723,26 +705,17 @@ Public Class mFrmH5015SK_店日別売上表
 
     End Function
     Private Function fnc予約更新処理() As Boolean
-        Dim intLoopCnt As Integer = 0
-        Dim intLoopCnt1 As Integer = 0
-        Dim intCount As Integer = 0                            '
         Dim sql_Renew As String = ""                            ' 
-        Dim sql_Del As String = ""
-        Dim sql_Add As String = ""                             '
         Dim objYosan As New clsYOSAN.mclsYOSAN
         Dim blnResult As Boolean
         Dim strMSGTX1 As String
-        Dim strMSGTX2 As String
-        Dim strNowDate As String
         Dim objMsg As clsCommDB.mclsCommDB
-        Dim intRow As Integer = 0
         Dim intLoop As Integer = 0
         Dim daNowDate As Date
         Dim intYMD As Integer
 
         blnResult = True
         strMSGTX1 = ""
-        strMSGTX2 = ""
 
         gobjCommDB.FncGET_MSG(11, 0)
         strMSGTX1 = gobjCommDB.mstrMsg_1
@@ -830,7 +803,6 @@ Public Class mFrmH5015SK_店日別売上表
         intRow = CType(Me.mrs店日別売上表.CurrentRow, GrapeCity.Win.MultiRow.Section).Index
         Dim I As Integer = 0
         Dim J As Integer = 0
-        Dim decTotal As Decimal = 0
 
         If (CDec(mrs店日別売上表(intRow, "日割＿実績").Value) = 0 Or CDec(mrs店日別売上表(intRow, "日割＿予算").Value) = 0) Then
             mrs店日別売上表(intRow, "日割＿達成率").Value = 0
@@ -938,9 +910,6 @@ Public Class mFrmH5015SK_店日別売上表
         gobjCommDB.mstrCSV_Write_Filter_Chk = ".PDF"
         gobjCommDB.pfcCSV_Write_Main()
 
-        Dim strFile_Name As String
-        strFile_Name = gobjCommDB.mstrCSV_Write_File_Name     ' 書き込み終了時の情報保管
-
         Dim intStatus As Integer
         intStatus = gobjCommDB.mintCSV_Write_Status          ' 書き込み終了時の情報保管
 
@@ -1043,9 +1012,6 @@ Public Class mFrmH5015SK_店日別売上表
         ' 客単価、ｾｯﾄ率
 
         Dim decDailyKyakuKin_10 As Decimal
-        Dim decDailyKyakuKin_100 As Decimal = 0
-
-        Dim decDailyKyakuKin_100_Fix As Decimal = 0
         Dim decDailySet_10 As Decimal
         Dim decDailySet_100 As Decimal = 0
         Dim decDailySet_100_Fix As Decimal = 0
@@ -1247,9 +1213,6 @@ Public Class mFrmH5015SK_店日別売上表
         '客単価
 
         Dim decDailyKyakuKin_10 As Decimal
-        Dim decDailyKyakuKin_100 As Decimal = 0
-
-        Dim decDailyKyakuKin_100_Fix As Decimal = 0
         Dim decDailySet_10 As Decimal
         Dim decDailySet_100 As Decimal = 0
         Dim decDailySet_100_Fix As Decimal = 0
