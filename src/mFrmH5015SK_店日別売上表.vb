@@ -231,14 +231,11 @@ Public Class mFrmH5015SK_店日別売上表
 
                 Me.Close()
             Case C_F印刷, C_F即印刷, C_FＰＤＦ, C_FＣＳＶ
-                Dim objMsg As clsCommDB.mclsCommDB
-                objMsg = gobjCommDB
-                If objMsg.FncGET_MSG(37, 37) Then
-                    CntFP.mcntFPstrMsg = objMsg.mstrMsg_1
+                If gobjCommDB.FncGET_MSG(37, 37) Then
+                    CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1
                 End If
 
                 CntFP.cntsubFP_Disp(5)             ' メッセージ表示
-                objMsg = Nothing
 
         End Select
 
@@ -272,13 +269,10 @@ Public Class mFrmH5015SK_店日別売上表
 
                 '印刷処理
                 Call subScreenImage_Get()
-                Dim objMsg1 As clsCommDB.mclsCommDB
-                objMsg1 = gobjCommDB
-                If objMsg1.FncGET_MSG(28, 28) Then
-                    CntFP.mcntFPstrMsg = objMsg1.mstrMsg_1
+                If gobjCommDB.FncGET_MSG(28, 28) Then
+                    CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1
                 End If
 
-                objMsg1 = Nothing
                 CntFP.cntsubFP_Disp(5)                             ' メッセージ表示
 
                 Dim intStatus As Integer
@@ -332,25 +326,17 @@ Public Class mFrmH5015SK_店日別売上表
     Private Sub sub更新処理()
 
         If fnc予約更新処理() Then
-            Dim objMsg01 As clsCommDB.mclsCommDB
-            objMsg01 = gobjCommDB
-            If objMsg01.FncGET_MSG(115, 81) Then
-                CntFP.mcntFPstrMsg = objMsg01.mstrMsg_1 & objMsg01.mstrMsg_2
+            If gobjCommDB.FncGET_MSG(115, 81) Then
+                CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1 & gobjCommDB.mstrMsg_2
             End If
 
             CntFP.cntsubFP_Disp(5)                          ' メッセージ表示
-
-            objMsg01 = Nothing
         Else
-            Dim objMsg01 As clsCommDB.mclsCommDB
-            objMsg01 = gobjCommDB
-            If objMsg01.FncGET_MSG(115, 21) Then
-                CntFP.mcntFPstrMsg = objMsg01.mstrMsg_1 & objMsg01.mstrMsg_2
+            If gobjCommDB.FncGET_MSG(115, 21) Then
+                CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1 & gobjCommDB.mstrMsg_2
             End If
 
             CntFP.cntsubFP_Disp(5)                          ' メッセージ表示
-
-            objMsg01 = Nothing
         End If
     End Sub
 
@@ -371,8 +357,7 @@ Public Class mFrmH5015SK_店日別売上表
         Me.mrs店日別売上表(rowIndex, cellName).Visible = True
     End Sub
     Private Sub RowHide(ByVal rowIndex As Int32, ByVal key As String)
-
-        Me.mrs店日別売上表(rowIndex, key & "合計").VerticalResize(20 * -1)
+        Me.mrs店日別売上表(rowIndex, key & "合計").VerticalResize(-20)
         CellHide(rowIndex, key & "合計")
         CellHide(rowIndex, key & "日割＿予算")
         CellHide(rowIndex, key & "日割＿実績")
@@ -422,13 +407,10 @@ Public Class mFrmH5015SK_店日別売上表
     Private Sub subＣＳＶ書出処理()
         Dim intStatus As Integer                                            ' 書き込み終了時の情報保管
 
-        Dim objMsg1 As clsCommDB.mclsCommDB
-        objMsg1 = gobjCommDB
-        If objMsg1.FncGET_MSG(26, 26) Then
-            CntFP.mcntFPstrMsg = objMsg1.mstrMsg_1
+        If gobjCommDB.FncGET_MSG(26, 26) Then
+            CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1
         End If
 
-        objMsg1 = Nothing
         CntFP.cntsubFP_Disp(5)                             ' メッセージ表示
 
         ' Both half-width and full-width spaces are removed from the title before it is used for
@@ -460,13 +442,10 @@ Public Class mFrmH5015SK_店日別売上表
             Case 0
                 If fncCSV_Write_Head() Then
                     If fncCSV_Write_Item() Then
-                        Dim objMsg01 As clsCommDB.mclsCommDB
-                        objMsg01 = gobjCommDB
-                        If objMsg01.FncGET_MSG(27, 27) Then
-                            CntFP.mcntFPstrMsg = objMsg01.mstrMsg_1
+                        If gobjCommDB.FncGET_MSG(27, 27) Then
+                            CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1
                         End If
 
-                        objMsg01 = Nothing
                         CntFP.cntsubFP_Disp(5)                ' メッセージ表示
                         ' The CSV folder is remembered for the next export only after the header
                         ' and every day line were written.
@@ -474,33 +453,23 @@ Public Class mFrmH5015SK_店日別売上表
                     End If
                 End If
             Case 1
-                Dim objMsg01 As clsCommDB.mclsCommDB
-                objMsg01 = gobjCommDB
-                If objMsg01.FncGET_MSG(21, 21) Then
-                    CntFP.mcntFPstrMsg = objMsg01.mstrMsg_1
+                If gobjCommDB.FncGET_MSG(21, 21) Then
+                    CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1
                 End If
 
                 CntFP.cntsubFP_Disp(5)                  ' メッセージ表示
-                objMsg01 = Nothing
             Case 2
-                Dim objMsg01 As clsCommDB.mclsCommDB
-                objMsg01 = gobjCommDB
-                If objMsg01.FncGET_MSG(22, 22) Then
-                    CntFP.mcntFPstrMsg = objMsg01.mstrMsg_1
+                If gobjCommDB.FncGET_MSG(22, 22) Then
+                    CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1
                 End If
 
                 CntFP.cntsubFP_Disp(5)                      ' メッセージ表示
-                objMsg01 = Nothing
             Case Else
-                Dim objMsg01 As clsCommDB.mclsCommDB
-                objMsg01 = gobjCommDB
-                If objMsg01.FncGET_MSG(20, 20) Then
-                    CntFP.mcntFPstrMsg = objMsg01.mstrMsg_1
+                If gobjCommDB.FncGET_MSG(20, 20) Then
+                    CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1
                 End If
 
                 CntFP.cntsubFP_Disp(5)                        ' メッセージ表示
-
-                objMsg01 = Nothing
         End Select
 
     End Sub
@@ -510,13 +479,10 @@ Public Class mFrmH5015SK_店日別売上表
 
         If gobjCommDB.pfcCSV_Write_Item(
             gstrPGMID, False, strItem_Write) = False Then
-            Dim objMsg01 As clsCommDB.mclsCommDB
-            objMsg01 = gobjCommDB
-            If objMsg01.FncGET_MSG(20, 20) Then
-                MsgBox(objMsg01.mstrMsg_1)
+            If gobjCommDB.FncGET_MSG(20, 20) Then
+                MsgBox(gobjCommDB.mstrMsg_1)
             End If
 
-            objMsg01 = Nothing
             Return False
         Else
             If fncCSV_Write_Title_Tenpo() Then
@@ -537,13 +503,10 @@ Public Class mFrmH5015SK_店日別売上表
 
         If gobjCommDB.pfcCSV_Write_Item(
             gstrPGMID, True, strItem_Write) = False Then
-            Dim objMsg01 As clsCommDB.mclsCommDB
-            objMsg01 = gobjCommDB
-            If objMsg01.FncGET_MSG(20, 20) Then
-                MsgBox(objMsg01.mstrMsg_1)
+            If gobjCommDB.FncGET_MSG(20, 20) Then
+                MsgBox(gobjCommDB.mstrMsg_1)
             End If
 
-            objMsg01 = Nothing
             Return False
         Else
             Return True
@@ -561,13 +524,10 @@ Public Class mFrmH5015SK_店日別売上表
 
         If gobjCommDB.pfcCSV_Write_Item(
             gstrPGMID, True, strItem_Write) = False Then
-            Dim objMsg01 As clsCommDB.mclsCommDB
-            objMsg01 = gobjCommDB
-            If objMsg01.FncGET_MSG(20, 20) Then
-                MsgBox(objMsg01.mstrMsg_1)
+            If gobjCommDB.FncGET_MSG(20, 20) Then
+                MsgBox(gobjCommDB.mstrMsg_1)
             End If
 
-            objMsg01 = Nothing
             Return False
         Else
             Return True
@@ -691,13 +651,10 @@ Public Class mFrmH5015SK_店日別売上表
             strItem_Write = strItem_Write & cls週単位売上.YearOnYearSetRate.ToString
 
             If gobjCommDB.pfcCSV_Write_Item(gstrPGMID, True, strItem_Write) = False Then
-                Dim objMsg01 As clsCommDB.mclsCommDB
-                objMsg01 = gobjCommDB
-                If objMsg01.FncGET_MSG(20, 20) Then
-                    MsgBox(objMsg01.mstrMsg_1)
+                If gobjCommDB.FncGET_MSG(20, 20) Then
+                    MsgBox(gobjCommDB.mstrMsg_1)
                 End If
 
-                objMsg01 = Nothing
                 Return False
             End If
 
@@ -709,7 +666,6 @@ Public Class mFrmH5015SK_店日別売上表
         Dim objYosan As New clsYOSAN.mclsYOSAN
         Dim blnResult As Boolean
         Dim strMSGTX1 As String
-        Dim objMsg As clsCommDB.mclsCommDB
         Dim intLoop As Integer = 0
         Dim daNowDate As Date
         Dim intYMD As Integer
@@ -727,14 +683,11 @@ Public Class mFrmH5015SK_店日別売上表
             Return False
         End If
 
-        objMsg = gobjCommDB
-        If objMsg.FncGET_MSG(115, 38) Then
-            CntFP.mcntFPstrMsg = objMsg.mstrMsg_1
+        If gobjCommDB.FncGET_MSG(115, 38) Then
+            CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1
         End If
 
         CntFP.cntsubFP_Disp(5)                          ' メッセージ表示
-
-        objMsg = Nothing
 
         objYosan.mcnnMate = gobjCommDB.mcnnMate
         objYosan.mobjcommDB = gobjCommDB
@@ -800,7 +753,7 @@ Public Class mFrmH5015SK_店日別売上表
         Dim intRow As Integer = 0
         ' The recalculated row is the one holding the current cell. Only that row's daily rate and
         ' difference are recomputed.
-        intRow = CType(Me.mrs店日別売上表.CurrentRow, GrapeCity.Win.MultiRow.Section).Index
+        intRow = Me.mrs店日別売上表.CurrentRow.Index
         Dim I As Integer = 0
         Dim J As Integer = 0
 
@@ -918,43 +871,31 @@ Public Class mFrmH5015SK_店日別売上表
         '---------------------------------------------------
         Select Case intStatus
             Case 0
-                Dim objMsg01 As clsCommDB.mclsCommDB
-                objMsg01 = gobjCommDB
-                If objMsg01.FncGET_MSG(29, 29) Then
-                    CntFP.mcntFPstrMsg = objMsg01.mstrMsg_1
+                If gobjCommDB.FncGET_MSG(29, 29) Then
+                    CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1
                 End If
 
-                objMsg01 = Nothing
                 CntFP.cntsubFP_Disp(5)                 ' メッセージ表示
 
             Case 1
 
-                Dim objMsg01 As clsCommDB.mclsCommDB
-                objMsg01 = gobjCommDB
-                If objMsg01.FncGET_MSG(21, 21) Then
-                    CntFP.mcntFPstrMsg = objMsg01.mstrMsg_1
+                If gobjCommDB.FncGET_MSG(21, 21) Then
+                    CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1
                 End If
 
                 CntFP.cntsubFP_Disp(5)                  ' メッセージ表示
-                objMsg01 = Nothing
             Case 2
-                Dim objMsg01 As clsCommDB.mclsCommDB
-                objMsg01 = gobjCommDB
-                If objMsg01.FncGET_MSG(23, 23) Then
-                    CntFP.mcntFPstrMsg = objMsg01.mstrMsg_1
+                If gobjCommDB.FncGET_MSG(23, 23) Then
+                    CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1
                 End If
 
                 CntFP.cntsubFP_Disp(5)                      ' メッセージ表示
-                objMsg01 = Nothing
             Case Else
-                Dim objMsg01 As clsCommDB.mclsCommDB
-                objMsg01 = gobjCommDB
-                If objMsg01.FncGET_MSG(20, 20) Then
-                    CntFP.mcntFPstrMsg = objMsg01.mstrMsg_1
+                If gobjCommDB.FncGET_MSG(20, 20) Then
+                    CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1
                 End If
 
                 CntFP.cntsubFP_Disp(5)                  ' メッセージ表示
-                objMsg01 = Nothing
         End Select
         Return intStatus
     End Function
