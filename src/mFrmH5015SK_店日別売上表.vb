@@ -72,14 +72,14 @@ Public Class mFrmH5015SK_店日別売上表
         CntFP.mcntFP_Init()                                                     ' コントロール初期化
 
         CntFP.mcntFPintF_FUNC(0) = True
-        CntFP.mcntFPintF_FUNC(1) = True                                         ' ファンクション１を使用
+        CntFP.mcntFPintF_FUNC(C_F終了) = True                                         ' ファンクション１を使用
         CntFP.mcntFPstrL_NAME(C_F終了) = "F" & C_F終了                          ' 　
         CntFP.mcntFPstrB_NAME(C_F終了) = "終了"                                 ' 　
         CntFP.mcntFPcolBColor(C_F終了) = System.Drawing.Color.LightCoral        '
         CntFP.mcntFPcolFColor(C_F終了) = System.Drawing.Color.Black             '
 
         ' F3 is disabled, but its label and colors are still set.
-        CntFP.mcntFPintF_FUNC(3) = False                                         ' ファンクション３を未使用
+        CntFP.mcntFPintF_FUNC(C_F中止) = False                                         ' ファンクション３を未使用
         CntFP.mcntFPstrL_NAME(C_F中止) = "F" & C_F中止                            ' 　
         CntFP.mcntFPstrB_NAME(C_F中止) = "中止"                                 ' 　
         CntFP.mcntFPcolBColor(C_F中止) = System.Drawing.Color.LightPink         ' 
