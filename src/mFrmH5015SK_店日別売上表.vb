@@ -276,7 +276,7 @@ Public Class mFrmH5015SK_店日別売上表
                 CntFP.cntsubFP_Disp(5)                             ' メッセージ表示
 
                 Dim intStatus As Integer
-                intStatus = subPDFFile_Out()
+                intStatus = fncPDFFile_Out()
                 ' The print form for PDF output is opened only when the save dialog returned
                 ' status 0.
                 If intStatus = 0 Then
@@ -325,7 +325,7 @@ Public Class mFrmH5015SK_店日別売上表
 
     Private Sub sub更新処理()
 
-        If fnc予約更新処理() Then
+        If fnc予算更新処理() Then
             If gobjCommDB.FncGET_MSG(115, 81) Then
                 CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1 & gobjCommDB.mstrMsg_2
             End If
@@ -661,7 +661,7 @@ Public Class mFrmH5015SK_店日別売上表
         Next
 
     End Function
-    Private Function fnc予約更新処理() As Boolean
+    Private Function fnc予算更新処理() As Boolean
         Dim sql_Renew As String = ""                            ' 
         Dim objYosan As New clsYOSAN.mclsYOSAN
         Dim blnResult As Boolean
@@ -851,7 +851,7 @@ Public Class mFrmH5015SK_店日別売上表
 
 
     End Sub
-    Private Function subPDFFile_Out() As Integer
+    Private Function fncPDFFile_Out() As Integer
         gobjCommDB.mstrCSV_Write_Title = (
             Replace(Replace(gHeaderTitle, " ", ""), "　", "")) & "ＰＤＦ書出し"
 
