@@ -804,17 +804,17 @@ Public Class mFrmH5015SK_店日別売上表
         ' 再計算:月間累計予算累計 再計算:月間累計実績累計
         I = 0
         J = 0
-        Dim decKey1 As Decimal = 0
+        Dim dec累計予算 As Decimal = 0
 
         ' The cumulative budget is rebuilt as a running sum from day 0, so an edit on any day
         ' updates every later day's cumulative budget, rate and difference. For example, budgets
         ' 100, 200 and 300 give cumulatives 100, 300 and 600.
         For I = 0 To gdtbMain.Rows.Count - 1
-            decKey1 = 0
+            dec累計予算 = 0
             For J = 0 To I
-                decKey1 = decKey1 + CDec(mrs店日別売上表(J, "日割＿予算").Value)
+                dec累計予算 = dec累計予算 + CDec(mrs店日別売上表(J, "日割＿予算").Value)
             Next
-            mrs店日別売上表(I, "月間＿累計予算").Value = decKey1
+            mrs店日別売上表(I, "月間＿累計予算").Value = dec累計予算
             If CDec(mrs店日別売上表(I, "月間＿累計実績").Value) = 0 Or CDec(mrs店日別売上表(I, "月間＿累計予算").Value) = 0 Then
                 mrs店日別売上表(I, "月間＿達成率").Value = 0
             Else
@@ -822,7 +822,7 @@ Public Class mFrmH5015SK_店日別売上表
             End If
             mrs店日別売上表(I, "月間＿差異").Value = CDec(mrs店日別売上表(I, "月間＿累計実績").Value) - CDec(mrs店日別売上表(I, "月間＿累計予算").Value)
             If I = gdtbMain.Rows.Count - 1 Then
-                mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿月間＿累計予算").Value = decKey1
+                mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿月間＿累計予算").Value = dec累計予算
                 If CDec(mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿月間＿累計実績").Value) = 0 Or CDec(mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿月間＿累計予算").Value) = 0 Then
                     mrs店日別売上表(gdtbMain.Rows.Count - 1, "合計＿月間＿達成率").Value = 0
                 Else
