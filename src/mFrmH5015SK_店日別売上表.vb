@@ -1024,23 +1024,23 @@ Public Class mFrmH5015SK_店日別売上表
 
         ' 昨年客単価
 
-        Dim decDailyKyakuKin As Decimal = 0
+        Dim decPreYearKyakuKin As Decimal = 0
         ' The empty branch leaves last year's unit price at 0, which makes the year-on-year unit
         ' price 0.
         If CDec(mRow_Main("Z_URI")) = 0 Or dPreYearKyaku = 0 Then
         Else
-            decDailyKyakuKin = Fix(CDec(mRow_Main("Z_URI")) / dPreYearKyaku)
+            decPreYearKyakuKin = Fix(CDec(mRow_Main("Z_URI")) / dPreYearKyaku)
         End If
 
-        If decDailyKyakuKin_10 = 0 Or decDailyKyakuKin = 0 Then
+        If decDailyKyakuKin_10 = 0 Or decPreYearKyakuKin = 0 Then
             mrs店日別売上表(intI, "前年比客単価").Value = 0
         Else
-            mrs店日別売上表(intI, "前年比客単価").Value = Fix(decDailyKyakuKin_10 / decDailyKyakuKin * 100)
+            mrs店日別売上表(intI, "前年比客単価").Value = Fix(decDailyKyakuKin_10 / decPreYearKyakuKin * 100)
         End If
         ' ｾｯﾄ率前年比
 
         ' 昨年ｾｯﾄ率
-        Dim decDailySet As Decimal = 0
+        Dim decPreYearSet As Decimal = 0
 
         If CDec(mRow_Main("Z_URI_KOSU")) = 0 Or dPreYearKyaku = 0 Then
         Else
@@ -1049,15 +1049,15 @@ Public Class mFrmH5015SK_店日別売上表
 
             decDailySet_Zen = CDec(mRow_Main("Z_URI_KOSU")) / dPreYearKyaku * 100
             decDailySet_Fix_Zen = CInt(Fix(decDailySet_Zen))
-            decDailySet = decDailySet_Fix_Zen / 100
+            decPreYearSet = decDailySet_Fix_Zen / 100
         End If
 
-        If decDailySet_10 = 0 Or decDailySet = 0 Then
+        If decDailySet_10 = 0 Or decPreYearSet = 0 Then
             mrs店日別売上表(intI, "前年比ｾｯﾄ率").Value = 0
         Else
             ' The two set rates are scaled by 100 alike, so this is this year's rate over last
             ' year's as a truncated percentage. For example, 2.33 against 2.00 gives 116.
-            mrs店日別売上表(intI, "前年比ｾｯﾄ率").Value = Fix((decDailySet_100 * 100) / (decDailySet * 100) * 100)
+            mrs店日別売上表(intI, "前年比ｾｯﾄ率").Value = Fix((decDailySet_100 * 100) / (decPreYearSet * 100) * 100)
         End If
 
 
@@ -1197,21 +1197,21 @@ Public Class mFrmH5015SK_店日別売上表
             mrs店日別売上表(intI, "合計＿前年比点数").Value = Fix(mdecTotal_Uri_Kosu / mdecTotal_Z_Uri_Kosu * 100)
         End If
         ' 客単価前年比
-        Dim decDailyKyakuKin As Decimal = 0
+        Dim decPreYearKyakuKin As Decimal = 0
         If mdecTotal_Z_Uri = 0 Or mdecTotal_Z_Kyaku = 0 Then
         Else
             ' Last year's month unit price is total sales over the summed found-day customers,
             ' truncated to a whole amount.
-            decDailyKyakuKin = Fix(mdecTotal_Z_Uri / mdecTotal_Z_Kyaku)
+            decPreYearKyakuKin = Fix(mdecTotal_Z_Uri / mdecTotal_Z_Kyaku)
         End If
-        If decDailyKyakuKin_10 = 0 Or decDailyKyakuKin = 0 Then
+        If decDailyKyakuKin_10 = 0 Or decPreYearKyakuKin = 0 Then
             mrs店日別売上表(intI, "合計＿前年比客単価").Value = 0
         Else
-            mrs店日別売上表(intI, "合計＿前年比客単価").Value = Fix(decDailyKyakuKin_10 / decDailyKyakuKin * 100)
+            mrs店日別売上表(intI, "合計＿前年比客単価").Value = Fix(decDailyKyakuKin_10 / decPreYearKyakuKin * 100)
         End If
 
         ' セット率前年比                 
-        Dim decDailySet As Decimal = 0
+        Dim decPreYearSet As Decimal = 0
         If mdecTotal_Z_Uri_Kosu = 0 Or mdecTotal_Z_Kyaku = 0 Then
         Else
             Dim decDailySet_Zen As Decimal = 0
@@ -1219,12 +1219,12 @@ Public Class mFrmH5015SK_店日別売上表
 
             decDailySet_Zen = mdecTotal_Z_Uri_Kosu / mdecTotal_Z_Kyaku * 100
             decDailySet_Fix_Zen = CInt(Fix(decDailySet_Zen))
-            decDailySet = decDailySet_Fix_Zen / 100
+            decPreYearSet = decDailySet_Fix_Zen / 100
         End If
-        If decDailySet_10 = 0 Or decDailySet = 0 Then
+        If decDailySet_10 = 0 Or decPreYearSet = 0 Then
             mrs店日別売上表(intI, "合計＿前年比ｾｯﾄ率").Value = 0
         Else
-            mrs店日別売上表(intI, "合計＿前年比ｾｯﾄ率").Value = Fix((decDailySet_100 * 100) / (decDailySet * 100) * 100)
+            mrs店日別売上表(intI, "合計＿前年比ｾｯﾄ率").Value = Fix((decDailySet_100 * 100) / (decPreYearSet * 100) * 100)
         End If
     End Sub
 End Class
